@@ -176,8 +176,10 @@ Public Class FormOpt
 
     Private Sub _B_Del_Store_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _B_Del_Store.Click
         Try
-            _LB_Store.Items.RemoveAt(_SelLBI)
+            ' The stored list goes first: removing the selected row resets _SelLBI through
+            ' _LB_Store_Changed.
             _ListStoreMsg.RemoveAt(_SelLBI)
+            _LB_Store.Items.RemoveAt(_SelLBI)
             ' After a delete no row is current until the user picks one. Until then Update and
             ' Delete fail and only log.
             _SelLBI = -1
