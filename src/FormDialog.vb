@@ -14,6 +14,8 @@ Public Class FormDialog
 				Dim _wk_rect As Rectangle
 				Dim _x, _y, _w, _h As Integer
 				If Me.Visible Then
+					' The label takes the text first, so the centring below uses the real size.
+					_L_Dlg.Text = _RqTxt
 					If _DispRectList.Count > 0 Then
 						_wk_rect = _DispRectList(_CurDispPos)
 						_x = _wk_rect.Left

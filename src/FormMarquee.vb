@@ -548,6 +548,75 @@ Public Class FormMarquee
         End Try
     End Sub
 
+    ''' <summary>
+    ''' 表示用の別スレッド。表示は _FormMrq_Disp が UI スレッドへ渡す
+    ''' </summary>
+    Private Sub _Thr_Marquee_Msg()
+        Try
+            _FormMrq_Disp()
+        Catch ex As Exception
+            _LogOut(ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 透明な rect の大きさのビットマップに、縁から20px離して文字をブラシ(グラデーション)で描く
+    ''' </summary>
+    Private Function _GetStrBMP(ByVal _Txt As String, ByVal _Fnt As Font, ByVal _Br As Brush, ByVal _Rect As Rectangle) As Bitmap
+        Dim _BMP As New Bitmap(_Rect.Width, _Rect.Height)
+        Using _Gr As Graphics = Graphics.FromImage(_BMP)
+            _Gr.Clear(Color.Transparent)
+            _Gr.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
+            _Gr.DrawString(_Txt, _Fnt, _Br, 20, 20, New StringFormat)
+        End Using
+        Return _BMP
+    End Function
+
+    ''' <summary>
+    ''' 透明な rect の大きさのビットマップに、縁から10px離して文字の縁をペンで描き、中をブラシで塗る
+    ''' </summary>
+    Private Function _GetStrBMP(ByVal _Txt As String, ByVal _Fnt As Font, ByVal _Pn As Pen, ByVal _Br As Brush, ByVal _Rect As Rectangle) As Bitmap
+        Dim _BMP As New Bitmap(_Rect.Width, _Rect.Height)
+        Using _Gr As Graphics = Graphics.FromImage(_BMP), _Path As New Drawing2D.GraphicsPath
+            _Gr.Clear(Color.Transparent)
+            _Gr.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+            _Path.AddString(_Txt, _Fnt.FontFamily, _Fnt.Style, _Gr.DpiY * _Fnt.SizeInPoints / 72, New Point(10, 10), New StringFormat)
+            _Gr.DrawPath(_Pn, _Path)
+            _Gr.FillPath(_Br, _Path)
+        End Using
+        Return _BMP
+    End Function
+
+    ''' <summary>
+    ''' 描かれた(透明でない)画素を囲む矩形。無ければ空の矩形
+    ''' </summary>
+    Private Function _Mesure_String_Sub(ByVal _BMP As Bitmap) As Rectangle
+        Dim _W As Integer = _BMP.Width
+        Dim _H As Integer = _BMP.Height
+        Dim _Px(_W * _H - 1) As Integer
+        Dim _Data As Imaging.BitmapData = _BMP.LockBits(New Rectangle(0, 0, _W, _H), Imaging.ImageLockMode.ReadOnly, Imaging.PixelFormat.Format32bppArgb)
+        Try
+            For _Y As Integer = 0 To _H - 1
+                Runtime.InteropServices.Marshal.Copy(_Data.Scan0 + _Y * _Data.Stride, _Px, _Y * _W, _W)
+            Next
+        Finally
+            _BMP.UnlockBits(_Data)
+        End Try
+        Dim _L As Integer = _W, _T As Integer = _H, _R As Integer = -1, _B As Integer = -1
+        For _Y As Integer = 0 To _H - 1
+            For _X As Integer = 0 To _W - 1
+                If (_Px(_Y * _W + _X) And &HFF000000) <> 0 Then
+                    If _X < _L Then _L = _X
+                    If _X > _R Then _R = _X
+                    If _Y < _T Then _T = _Y
+                    _B = _Y
+                End If
+            Next
+        Next
+        If _R < 0 Then Return Rectangle.Empty
+        Return Rectangle.FromLTRB(_L, _T, _R + 1, _B + 1)
+    End Function
+
 #End Region
 
 
