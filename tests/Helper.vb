@@ -8,7 +8,10 @@ Imports System.Threading
 ''' </summary>
 Module Helper
 
-    ''' <summary>Runs the body on its own STA thread and hands back what it threw.</summary>
+    ''' <summary>
+    ''' Runs the body on its own STA thread and hands back what it threw. What a failed test left
+    ''' on screen is closed, so that it catches no key or click of the next test.
+    ''' </summary>
     Public Sub _OnUI(ByVal _Body As Action)
         Dim _Err As Exception = Nothing
         Dim _T As New Thread(Sub()
@@ -16,11 +19,16 @@ Module Helper
                                      _Body()
                                  Catch ex As Exception
                                      _Err = ex
+                                 Finally
+                                     If _InMarquee Then _FormMarquee._FormMrq_Close("test end")
+                                     For Each _F As Form In {_FormOpt, _FormDialog, _FormMarquee}
+                                         If _F IsNot Nothing Then _F.Dispose()
+                                     Next
                                  End Try
-                             End Sub)
+                             End Sub) With {.IsBackground = True}
         _T.SetApartmentState(ApartmentState.STA)
         _T.Start()
-        _T.Join()
+        If Not _T.Join(60000) Then Throw New TimeoutException("the test did not end")
         If _Err IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(_Err).Throw()
     End Sub
 

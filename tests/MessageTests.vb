@@ -41,7 +41,7 @@ Public Class MessageTests
     Public Sub MarqueeMessage_ScrollsInTheSavedColour_AndAKeyEndsIt()
         _OnUI(Sub()
                   _Files("Col_Mrq1=" & Color.Blue.ToArgb & vbLf & "FontName=" & _AnyFont() & vbLf & "FontSize=40", Nothing)
-                  Dim _Main As Form = _Begin("/M", "/T5", "Hello")
+                  Dim _Main As Form = _Begin("/M", "/T30", "Hello")
                   Assert.Same(_FormMarquee, _Main)
                   Assert.True(_Until(Function() _InMarquee AndAlso _FormMarquee.Bounds = Screen.PrimaryScreen.Bounds))
                   Assert.True(_Until(Function() _Band().Contains(Color.Blue.ToArgb)))
@@ -63,7 +63,7 @@ Public Class MessageTests
                   Assert.InRange((_List2ndMsg.Single._End - Now).TotalSeconds, 4, 5)
                   Assert.True(_Until(Function() _InMarquee))
                   _XDo("mousemove 300 300 click 1")
-                  Assert.True(_Until(Function() _FormMarquee.IsDisposed))
+                  Assert.True(_Until(Function() _FormMarquee.IsDisposed, 2))
                   Assert.Equal("", _Log())
               End Sub)
     End Sub
