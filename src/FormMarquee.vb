@@ -509,7 +509,8 @@ Public Class FormMarquee
             If _BMP_Txt Is Nothing Then Exit Sub
 
             Dim movS As Integer = _BMP_Txt.Width
-            _DrwStart += _Feed
+            ' The start wraps at the text's width, so the first tile never has a negative width.
+            _DrwStart = (_DrwStart + _Feed) Mod movS
 
             Dim _Dc_X As Integer
             Dim _Sc_X As Integer

@@ -47,6 +47,10 @@ Public Class MessageTests
                   Assert.True(_Until(Function() _Band().Contains(Color.Blue.ToArgb)))
                   Dim _Was As Integer() = _Band()
                   Assert.True(_Until(Function() Not _Band().SequenceEqual(_Was)))
+                  ' However long it scrolls, the start stays inside the text's picture.
+                  Dim _Field As Func(Of String, Object) = Function(n) GetType(FormMarquee).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(_FormMarquee)
+                  For _I As Integer = 1 To 300 : _Tick(_FormMarquee, "_Tim_Marquee_Tick") : Next
+                  Assert.InRange(CInt(_Field("_DrwStart")), 0, CType(_Field("_BMP_Txt"), Bitmap).Width - 1)
                   _XDo("key a")
                   Assert.True(_Until(Function() _FormMarquee.IsDisposed))
                   Assert.Equal("", _Log())
