@@ -97,8 +97,8 @@ Public Class FormOpt
                 _Col_Dlg_Fore = _B_Col_DlgF.BackColor
                 _Col_Dlg_Back = _B_Col_DlgB.BackColor
                 Dim Cla As Button = DirectCast(sender, Button)
-                If Cla.Name Is _B_Col_Mrq1 _
-                OrElse Cla.Name Is _B_Col_Mrq2 Then
+                If Cla Is _B_Col_Mrq1 _
+                OrElse Cla Is _B_Col_Mrq2 Then
                     _Make_Font()                'フォント更新
                 End If
             End If
@@ -407,6 +407,7 @@ Public Class FormOpt
                     _CbBx_Font_Mrq.Items.Add(FntF.Name)                     'コンボボックスのアイテムとして追加
                 End If
             Next
+            FntClc.Dispose()
             If _RqFontName = "" Then _CbBx_Font_Mrq.SelectedItem = "ＭＳ Ｐゴシック"
         Catch ex As Exception
             _LogOut(ex)
@@ -424,11 +425,13 @@ Public Class FormOpt
       If _Inzed = False OrElse _InSet = True Then Exit Sub
       If _ListFont Is Nothing OrElse _ListFont.Count < 1 OrElse _RqFontSize = Nothing Then Exit Sub   'フォントの読み込みに失敗、サイズ未設定なら
       If _RqFontName = "" Then Exit Sub                 'フォント名未設定なら
+      Dim _Prev As Font = _FontMrq
       _FontMrq = New Font(_RqFontName, _RqFontSize, FontStyle.Regular)          'フォントをサイズとスタイルを指定して生成
+      If _Prev IsNot Nothing Then _Prev.Dispose()
       ' Each step copies name and size and ORs in one more style, so Bold plus Italic gives
-      ' Bold|Italic.
-      If _RqFontBold Then _FontMrq = New Font(_FontMrq, _FontMrq.Style Or FontStyle.Bold)
-      If _RqFontItalic Then _FontMrq = New Font(_FontMrq, _FontMrq.Style Or FontStyle.Italic)
+      ' Bold|Italic. The font that a step replaces is disposed.
+      If _RqFontBold Then _Prev = _FontMrq : _FontMrq = New Font(_FontMrq, _FontMrq.Style Or FontStyle.Bold) : _Prev.Dispose()
+      If _RqFontItalic Then _Prev = _FontMrq : _FontMrq = New Font(_FontMrq, _FontMrq.Style Or FontStyle.Italic) : _Prev.Dispose()
     Catch ex As Exception
       _LogOut(ex)
     End Try
