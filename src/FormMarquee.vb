@@ -62,6 +62,8 @@ Public Class FormMarquee
     Private _FromMe As Boolean
 
     Private _BMP_Txt As Bitmap
+    ' Paint and the display thread in _FormMrq_Disp both make _BMP_Merge.
+    Private ReadOnly _Lock_Merge As New Object
 
     Private _DrwStart As Integer
     Private _Feed As Integer
@@ -190,8 +192,11 @@ Public Class FormMarquee
                     _ScrnH = Screen.PrimaryScreen.Bounds.Height
                 End If
 
-                If _BMP_Merge IsNot Nothing Then _BMP_Merge.Dispose()
-                _BMP_Merge = New Bitmap(_ScrnW, _ScrnH)
+                ' The display thread may still be filling the bitmap that it made.
+                SyncLock _Lock_Merge
+                    If _BMP_Merge IsNot Nothing Then _BMP_Merge.Dispose()
+                    _BMP_Merge = New Bitmap(_ScrnW, _ScrnH)
+                End SyncLock
 
                 Me.SuspendLayout()
                 Me.Bounds = New Rectangle(_ScrnX, _ScrnY, _ScrnW, _ScrnH)
@@ -397,10 +402,12 @@ Public Class FormMarquee
                     _ScrnH = Screen.PrimaryScreen.Bounds.Height
                 End If
 
-                _BMP_Merge = New Bitmap(_ScrnW, _ScrnH)
-                Using _Gr As Graphics = Graphics.FromImage(_BMP_Merge)
-                    _Gr.FillRectangle(Brushes.White, 0, 0, _ScrnW, _ScrnH)
-                End Using
+                SyncLock _Lock_Merge
+                    _BMP_Merge = New Bitmap(_ScrnW, _ScrnH)
+                    Using _Gr As Graphics = Graphics.FromImage(_BMP_Merge)
+                        _Gr.FillRectangle(Brushes.White, 0, 0, _ScrnW, _ScrnH)
+                    End Using
+                End SyncLock
 
             End If
 
