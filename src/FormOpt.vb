@@ -123,8 +123,8 @@ Public Class FormOpt
             End If
             Mst._Str = Now.ToString("HH:mm:ss")
             ' The end time is now plus the display time in seconds, for example 30 s after the
-            ' click. A display time of 0 is labelled as manual close.
-            Mst._End = Now.AddSeconds(CInt(_UD_DspTim.Value))
+            ' click. A display time of 0 means manual close, so the test stays until it is closed.
+            Mst._End = If(_UD_DspTim.Value = 0, Date.MaxValue, Now.AddSeconds(CInt(_UD_DspTim.Value)))
             _List2ndMsg.Add(Mst)
             If _RqMrq = True Then
                 _FormMarquee.Show()

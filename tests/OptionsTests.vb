@@ -133,11 +133,13 @@ Public Class OptionsTests
                   With _FormOpt
                       ._UD_DspTim.Value = 1
                       For Each _End As String In {"expiry", "click"}
+                          ' A display time of 0 keeps the test on screen until it is clicked.
+                          If _End = "click" Then ._UD_DspTim.Value = 0
                           ._B_Test.PerformClick()
                           Assert.True(_Until(Function() _FormDialog._L_Dlg.Text.Contains("ダイアログテスト")))
                           Assert.True(._L_Test.Visible)
                           Assert.False(._B_Test.Enabled)
-                          If _End = "click" Then ._UD_DspTim.Value = 30 : _ClickOn(_FormDialog)
+                          If _End = "click" Then Assert.False(_Until(Function() Not _FormDialog.Visible, 1.5)) : _ClickOn(_FormDialog)
                           Assert.True(_Until(Function() ._B_Test.Enabled))
                           Assert.False(._L_Test.Visible OrElse _FormDialog.Visible)
                           Assert.True(.Visible)
