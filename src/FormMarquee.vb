@@ -290,8 +290,6 @@ Public Class FormMarquee
     Private Sub _Tim_Marquee_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _Tim_Marquee.Tick
         Try
 
-            Dim P As Point = Cursor.Position
-
             If _MsgAbt = True Then
                 Me._FormMrq_Close("mrq tim abt")
             Else
