@@ -20,9 +20,7 @@ Public Class FormOpt
     Private Sub Me_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         Try
             ' The saved position is applied because the designer sets StartPosition to Manual.
-            Dim X As Integer = _OptLocX
-            Dim Y As Integer = _OptLocY
-            Me.Location = New System.Drawing.Point(X, Y)
+            Me.Location = New System.Drawing.Point(_OptLocX, _OptLocY)
             ' The list must be filled before _SetValue selects the saved font name from it.
             _Make_FontList()
             _SetValue()
@@ -96,9 +94,8 @@ Public Class FormOpt
                 _Col_Mrq2 = _B_Col_Mrq2.BackColor
                 _Col_Dlg_Fore = _B_Col_DlgF.BackColor
                 _Col_Dlg_Back = _B_Col_DlgB.BackColor
-                Dim Cla As Button = DirectCast(sender, Button)
-                If Cla Is _B_Col_Mrq1 _
-                OrElse Cla Is _B_Col_Mrq2 Then
+                If sender Is _B_Col_Mrq1 _
+                OrElse sender Is _B_Col_Mrq2 Then
                     _Make_Font()                'フォント更新
                 End If
             End If
