@@ -459,29 +459,27 @@ Public Class FormMarquee
 
                 Dim Rct_Grad As Rectangle = New Rectangle(0, 0, CInt(Ssz.Width + 40), CInt(Ssz.Height + 40))
                 Using _BMP As Bitmap = _GetStrBMP(_RqTxt, _FontMrq, _LnBr, Rct_Grad)
-                    Using _Gr As Graphics = Graphics.FromImage(_BMP)
-                        _MrqRect = _Mesure_String_Sub(_BMP)
+                    _MrqRect = _Mesure_String_Sub(_BMP)
 
-                        _LnBr.Dispose()
-                        _LnBr = New System.Drawing.Drawing2D.LinearGradientBrush(_MrqRect, _Col_Mrq1, _Col_Mrq2, Drawing2D.LinearGradientMode.Horizontal)
-                        _LnBr.Dispose()
+                    _LnBr.Dispose()
+                    _LnBr = New System.Drawing.Drawing2D.LinearGradientBrush(_MrqRect, _Col_Mrq1, _Col_Mrq2, Drawing2D.LinearGradientMode.Horizontal)
+                    _LnBr.Dispose()
 
-                        ' A zero-size result leaves the previous _BMP_Txt in place.
-                        If _MrqRect.Width = 0 OrElse _MrqRect.Height = 0 Then
-                            Exit Sub
-                        End If
+                    ' A zero-size result leaves the previous _BMP_Txt in place.
+                    If _MrqRect.Width = 0 OrElse _MrqRect.Height = 0 Then
+                        Exit Sub
+                    End If
 
-                        ' The extra 100 px of width stays blank, giving a gap between one copy of
-                        ' the text and the next when tiled.
-                        If _BMP_Txt IsNot Nothing Then _BMP_Txt.Dispose()
-                        _BMP_Txt = New Bitmap(_MrqRect.Width + 100, _MrqRect.Height)
-                        Using _GrMs As Graphics = Graphics.FromImage(_BMP_Txt)
-                            ' Drawing at the negative offset shifts the region at _MrqRect.X,Y to
-                            ' the origin, cropping the padded bitmap to _MrqRect.
-                            _GrMs.DrawImage(_BMP, _MrqRect.X * -1, _MrqRect.Y * -1)
-                        End Using
-
+                    ' The extra 100 px of width stays blank, giving a gap between one copy of
+                    ' the text and the next when tiled.
+                    If _BMP_Txt IsNot Nothing Then _BMP_Txt.Dispose()
+                    _BMP_Txt = New Bitmap(_MrqRect.Width + 100, _MrqRect.Height)
+                    Using _GrMs As Graphics = Graphics.FromImage(_BMP_Txt)
+                        ' Drawing at the negative offset shifts the region at _MrqRect.X,Y to
+                        ' the origin, cropping the padded bitmap to _MrqRect.
+                        _GrMs.DrawImage(_BMP, _MrqRect.X * -1, _MrqRect.Y * -1)
                     End Using
+
                 End Using
 
             Else
@@ -489,20 +487,18 @@ Public Class FormMarquee
 
                 Dim Rct As Rectangle = New Rectangle(0, 0, CInt(Ssz.Width + 20), CInt(Ssz.Height + 20))
                 Using _Pn As New Pen(_Col_Mrq1, 6), _Sb As New SolidBrush(_Col_Mrq1), _BMP As Bitmap = _GetStrBMP(_RqTxt, _FontMrq, _Pn, _Sb, Rct)
-                    Using _Gr As Graphics = Graphics.FromImage(_BMP)
-                        _MrqRect = _Mesure_String_Sub(_BMP)
+                    _MrqRect = _Mesure_String_Sub(_BMP)
 
-                        If _MrqRect.Width = 0 OrElse _MrqRect.Height = 0 Then
-                            Exit Sub
-                        End If
+                    If _MrqRect.Width = 0 OrElse _MrqRect.Height = 0 Then
+                        Exit Sub
+                    End If
 
-                        If _BMP_Txt IsNot Nothing Then _BMP_Txt.Dispose()
-                        _BMP_Txt = New Bitmap(_MrqRect.Width + 100, _MrqRect.Height)
-                        Using _GrMs As Graphics = Graphics.FromImage(_BMP_Txt)
-                            _GrMs.DrawImage(_BMP, _MrqRect.X * -1, _MrqRect.Y * -1)
-                        End Using
-
+                    If _BMP_Txt IsNot Nothing Then _BMP_Txt.Dispose()
+                    _BMP_Txt = New Bitmap(_MrqRect.Width + 100, _MrqRect.Height)
+                    Using _GrMs As Graphics = Graphics.FromImage(_BMP_Txt)
+                        _GrMs.DrawImage(_BMP, _MrqRect.X * -1, _MrqRect.Y * -1)
                     End Using
+
                 End Using
             End If
         Catch ex As Exception
