@@ -62,20 +62,20 @@ Public Class FormDialog
 	End Sub
 	Private Sub _Tim_Disp_Dlg_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles _Tim_Disp_Dlg.Elapsed
 		Try
-			Dim _ixd As Integer = -1
-			Dim _ixl As Integer = -1
-			Dim _str As String = _RqTxt
+			Dim _pos As Integer = -1
+			Dim _pos_expired As Integer = -1
+			Dim _old_txt As String = _RqTxt
 			' The text is rebuilt from every pending message and compared with the old text so the
 			' label is reset only on change.
 			_RqTxt = ""
 			For Each _sm As _StrcMsg In _List2ndMsg
-				_ixd += 1
+				_pos += 1
 				If Not _sm._Done Then
 					_RqTxt &= _sm._Str & vbCrLf & "　" & _sm._Msg & vbCrLf
 					If _sm._End <= Now() Then
 						' Only expiry of the final list entry ends the dialog, even if earlier
 						' entries are still pending.
-						If _ixd = _List2ndMsg.Count - 1 Then
+						If _pos = _List2ndMsg.Count - 1 Then
 							If _InTest OrElse _FormOpt.Visible Then
 								_Tim_Disp_Dlg.Stop()
 								_InTest = False
@@ -86,19 +86,19 @@ Public Class FormDialog
 							End If
 							Exit Sub
 						End If
-						If _ixl = -1 Then
-							_ixl = _ixd
+						If _pos_expired = -1 Then
+							_pos_expired = _pos
 						End If
 					End If
 				End If
 			Next _sm
-			If _ixl > -1 Then
+			If _pos_expired > -1 Then
 				' At most one expired message, the first in list order, is marked done per tick.
-				Dim _sm As _StrcMsg = _List2ndMsg(_ixl)
+				Dim _sm As _StrcMsg = _List2ndMsg(_pos_expired)
 				_sm._Done = True
-				_List2ndMsg(_ixl) = _sm
+				_List2ndMsg(_pos_expired) = _sm
 			End If
-			If _RqTxt <> _str Then
+			If _RqTxt <> _old_txt Then
 				_Dlg_Show(_RqTxt)
 			End If
 		Catch ex As Exception

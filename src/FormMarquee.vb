@@ -310,17 +310,17 @@ Public Class FormMarquee
     Private Sub _Tim_Disp_Mrq_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles _Tim_Disp_Mrq.Elapsed
         Try
 
-            Dim End_Cnt As Integer = -1
-            Dim Tmp_Cnt As Integer = -1
+            Dim Pos As Integer = -1
+            Dim Pos_Expired As Integer = -1
 
-            Dim Wrk As String = _RqTxt
+            Dim Old_Txt As String = _RqTxt
 
             _RqTxt = ""
 
             ' Rebuilds the text from every entry not yet done: the _Str line, then _Msg indented
-            ' by a full-width space. End_Cnt counts done entries too, so it is the list position.
+            ' by a full-width space. Pos counts done entries too, so it is the list position.
             For Each W As _StrcMsg In _List2ndMsg
-                End_Cnt += 1
+                Pos += 1
                 If W._Done = False Then
 
                     _RqTxt += W._Str & vbCrLf & "　" & W._Msg & vbCrLf
@@ -329,26 +329,26 @@ Public Class FormMarquee
                         ' Only expiry of the last list position ends the marquee. Earlier expired
                         ' entries are retired one per tick, the lowest index first, and still
                         ' appear in this tick's text.
-                        If End_Cnt = _List2ndMsg.Count - 1 Then
+                        If Pos = _List2ndMsg.Count - 1 Then
                             Me._FormMrq_Close("mrq tim")
                             Me.Hide()
                             Exit Sub
                         Else
-                            If Tmp_Cnt = -1 Then Tmp_Cnt = End_Cnt
+                            If Pos_Expired = -1 Then Pos_Expired = Pos
                         End If
                     End If
                 End If
             Next
 
-            If Tmp_Cnt > -1 Then
-                Dim Str As _StrcMsg = _List2ndMsg.Item(Tmp_Cnt)
-                Str._Done = True
-                _List2ndMsg.Item(Tmp_Cnt) = Str
+            If Pos_Expired > -1 Then
+                Dim Msg As _StrcMsg = _List2ndMsg.Item(Pos_Expired)
+                Msg._Done = True
+                _List2ndMsg.Item(Pos_Expired) = Msg
             End If
 
             ' Re-measuring and showing again happen only when the rebuilt text differs from the
             ' text saved before the rebuild.
-            If _RqTxt <> Wrk Then
+            If _RqTxt <> Old_Txt Then
 
                 _MeShow()
 
